@@ -1,0 +1,65 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+' Each test runs the real MainForm in a fresh temporary current directory (where settings.ini goes),
+' with a folder of files below it to rename.
+Public Class MainFormTests
+    Implements IDisposable
+
+    Private ReadOnly oldDirectory As String = Environment.CurrentDirectory
+    Private ReadOnly home As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly folder As String = Path.Combine(home, "files")
+    Private form As MainForm
+
+    Public Sub New()
+        Directory.CreateDirectory(folder)
+        Environment.CurrentDirectory = home
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If form IsNot Nothing Then form.Dispose()
+        Environment.CurrentDirectory = oldDirectory
+        Directory.Delete(home, True)
+    End Sub
+
+    Private Function ShowForm() As MainForm
+        form = New MainForm
+        form.Show()
+        Return form
+    End Function
+
+    ' Clicks the button and accepts each dialog it opens; returns how many opened.
+    Private Function ClickAndAccept(button As Button) As Integer
+        Dim dialogs As Integer = 0
+        Using timer As New Timer With {.Interval = 200}
+            AddHandler timer.Tick, Sub()
+                                       For Each open As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                                           If open IsNot form Then
+                                               dialogs += 1
+                                               If open.AcceptButton IsNot Nothing Then open.AcceptButton.PerformClick() Else open.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            timer.Start()
+            button.PerformClick()
+        End Using
+        Return dialogs
+    End Function
+
+    <Fact>
+    Public Sub StartShowsWindowWithItsIcon()
+        ShowForm()
+        Assert.True(form.Visible)
+        Assert.Equal("Filename Randomizer", form.Text)
+        Assert.Equal(16, form.Icon.Width)
+    End Sub
+
+    <Fact>
+    Public Sub BrowsePutsTheAcceptedFolderInTheTextBox()
+        ShowForm()
+        form.FolderBrowserDialog1.SelectedPath = folder
+        Assert.Equal(1, ClickAndAccept(form.browseButton))
+        Assert.Equal(folder, form.directoryNameTextBox.Text)
+    End Sub
+End Class
