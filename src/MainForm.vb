@@ -76,9 +76,9 @@ Public Class MainForm
     Private Sub MainForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim ini As New IniFile.IniFile(Path.Combine(My.Computer.FileSystem.CurrentDirectory, "settings.ini"), True)
         ini.AddSection("General", False)
-        ini.AddKey("lastPath", Me.directoryNameTextBox.Text, "general", False, Nothing)
+        ini.AddKey("lastPath", Me.directoryNameTextBox.Text, "General", False, Nothing)
         ' The Boolean is stored as "True" or "False", which MainForm_Load compares against.
-        ini.AddKey("hiddenChecked", Me.hideFilesCheckBox.Checked, "general", False, Nothing)
+        ini.AddKey("hiddenChecked", Me.hideFilesCheckBox.Checked, "General", False, Nothing)
 
         ini.Save("settings.ini")
     End Sub

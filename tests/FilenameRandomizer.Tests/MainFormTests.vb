@@ -24,6 +24,7 @@ Public Class MainFormTests
     End Sub
 
     Private Function ShowForm() As MainForm
+        If form IsNot Nothing Then form.Dispose()
         form = New MainForm
         form.Show()
         Return form
@@ -61,5 +62,26 @@ Public Class MainFormTests
         form.FolderBrowserDialog1.SelectedPath = folder
         Assert.Equal(1, ClickAndAccept(form.browseButton))
         Assert.Equal(folder, form.directoryNameTextBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingRemembersFolderAndCheckboxForTheNextStart()
+        ShowForm()
+        form.directoryNameTextBox.Text = folder
+        form.hideFilesCheckBox.Checked = True
+        form.Close()
+        Dim saved As String = File.ReadAllText(Path.Combine(home, "settings.ini"))
+        Assert.Contains("lastPath=" & folder, saved)
+        Assert.Contains("hiddenChecked=True", saved)
+
+        ShowForm()
+        Assert.Equal(folder, form.directoryNameTextBox.Text)
+        Assert.Equal(folder, form.FolderBrowserDialog1.SelectedPath)
+        Assert.True(form.hideFilesCheckBox.Checked)
+
+        ' A stored value other than True or False leaves the checkbox at its default.
+        File.WriteAllLines("settings.ini", {"[General]", "hiddenChecked=yes"})
+        ShowForm()
+        Assert.False(form.hideFilesCheckBox.Checked)
     End Sub
 End Class
