@@ -65,8 +65,7 @@ Public Class MainForm
 
     Function randomHexFileName(ByVal fileNameLength)
         Dim fileName As String = Nothing
-        ' 0 To n runs n + 1 times, so randomHexFileName(32) returns 33 characters.
-        For i As Integer = 0 To fileNameLength
+        For i As Integer = 1 To fileNameLength
             ' Next's upper bound is exclusive, so indexes 0 to 15 cover all 16 entries.
             fileName = fileName & characters(randomizer.Next(0, 16))
         Next

@@ -84,4 +84,34 @@ Public Class MainFormTests
         ShowForm()
         Assert.False(form.hideFilesCheckBox.Checked)
     End Sub
+
+    <Fact>
+    Public Sub RenameGivesOrdinaryFiles32HexCharactersAndLeavesProtectedFiles()
+        ' Each file holds its old name, so it can be found again after the rename.
+        For Each name As String In {"a.jpg", "b.txt", "Thumbs.db", "desktop.ini"}
+            File.WriteAllText(Path.Combine(folder, name), name)
+        Next
+        ShowForm()
+        form.directoryNameTextBox.Text = folder
+        Assert.Equal(1, ClickAndAccept(form.renameButton))
+
+        Dim renamedFiles As String() = Directory.GetFiles(folder)
+        Assert.Equal(4, renamedFiles.Length)
+        For Each renamed As String In renamedFiles
+            Dim oldName As String = File.ReadAllText(renamed)
+            If oldName = "Thumbs.db" Or oldName = "desktop.ini" Then
+                Assert.Equal(oldName, Path.GetFileName(renamed))
+            Else
+                Assert.Matches("^[0-9a-f]{32}\" & Path.GetExtension(oldName) & "$", Path.GetFileName(renamed))
+            End If
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RenameWithoutAFolderWarnsAndRenamesNothing()
+        File.WriteAllText("keep.txt", "")
+        ShowForm()
+        Assert.Equal(1, ClickAndAccept(form.renameButton))
+        Assert.Equal({Path.Combine(home, "keep.txt")}, Directory.GetFiles(home))
+    End Sub
 End Class
