@@ -45,9 +45,7 @@ Public Class MainForm
                 Dim fileList2 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(Me.directoryNameTextBox.Text)
                 For Each file As String In fileList2
                     Dim hiddenFile As New FileInfo(file)
-                    ' Assigning replaces every existing attribute (for example ReadOnly) rather
-                    ' than adding Hidden.
-                    hiddenFile.Attributes = FileAttributes.Hidden
+                    hiddenFile.Attributes = hiddenFile.Attributes Or FileAttributes.Hidden
                 Next
             End If
 

@@ -114,4 +114,16 @@ Public Class MainFormTests
         Assert.Equal(1, ClickAndAccept(form.renameButton))
         Assert.Equal({Path.Combine(home, "keep.txt")}, Directory.GetFiles(home))
     End Sub
+
+    <Fact>
+    Public Sub MarkingFilesHiddenKeepsTheirOtherAttributes()
+        Dim readOnlyFile As New FileInfo(Path.Combine(folder, "a.txt"))
+        readOnlyFile.Create().Close()
+        readOnlyFile.IsReadOnly = True
+        ShowForm()
+        form.directoryNameTextBox.Text = folder
+        form.hideFilesCheckBox.Checked = True
+        Assert.Equal(1, ClickAndAccept(form.renameButton))
+        Assert.True(New FileInfo(Directory.GetFiles(folder)(0)).IsReadOnly)
+    End Sub
 End Class
