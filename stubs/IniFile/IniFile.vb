@@ -2,7 +2,6 @@
 ' replacement written from MainForm's calls alone. It reads and writes plain INI text
 ' ([Section] lines and name=value lines); section and key names are case-sensitive.
 ' The Boolean flags of AddSection and AddKey, which MainForm passes as False, are not acted on.
-Imports System.IO
 
 Public Class Key
     Public Name As String

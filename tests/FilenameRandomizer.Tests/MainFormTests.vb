@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Windows.Forms
-Imports Xunit
-
 ' Each test runs the real MainForm in a fresh temporary current directory (where settings.ini goes),
 ' with a folder of files below it to rename.
 Public Class MainFormTests
@@ -23,12 +19,11 @@ Public Class MainFormTests
         Directory.Delete(home, True)
     End Sub
 
-    Private Function ShowForm() As MainForm
+    Private Sub ShowForm()
         If form IsNot Nothing Then form.Dispose()
         form = New MainForm
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     ' Clicks the button and accepts each dialog it opens; returns how many opened.
     Private Function ClickAndAccept(button As Button) As Integer
@@ -38,7 +33,7 @@ Public Class MainFormTests
                                        For Each open As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
                                            If open IsNot form Then
                                                dialogs += 1
-                                               If open.AcceptButton IsNot Nothing Then open.AcceptButton.PerformClick() Else open.Close()
+                                               open.AcceptButton.PerformClick()
                                            End If
                                        Next
                                    End Sub
