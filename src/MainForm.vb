@@ -64,8 +64,8 @@ Public Class MainForm
     Function randomHexFileName(ByVal fileNameLength)
         Dim fileName As String = Nothing
         For i As Integer = 1 To fileNameLength
-            ' Next's upper bound is exclusive, so indexes 0 to 15 cover all 16 entries.
-            fileName = fileName & characters(randomizer.Next(0, 16))
+            ' Next's upper bound is exclusive, so any entry of characters can be picked.
+            fileName = fileName & characters(randomizer.Next(0, characters.Length))
         Next
         Return fileName
     End Function
